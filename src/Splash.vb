@@ -15,7 +15,6 @@ Public Class Splash
         TotalSeconds += Me.Timer1.Interval
 
         If TotalSeconds > 2000 Then
-            Me.Finalize()
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
 
@@ -27,7 +26,6 @@ Public Class Splash
 
 
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
-        Me.Finalize()
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 End Class
