@@ -9,7 +9,7 @@ Public Module Example
         Dim RootNode As myTreeNode = BuildProject(Args(0))
 
         Call New Splash().ShowDialog()
-        Console.WriteLine(New ExecuteMohid(RootNode, Args(0)).ShowDialog())
+        Console.WriteLine(New ExecuteMohid(RootNode, Args(0)).ShowDialog().ToString())
     End Sub
 
     ''' <summary>
