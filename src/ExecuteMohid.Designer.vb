@@ -140,7 +140,7 @@ Partial Class ExecuteMohid
         '
         'ButtonOK
         '
-        Me.ButtonOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.ButtonOK.DialogResult = System.Windows.Forms.DialogResult.None
         Me.ButtonOK.Location = New System.Drawing.Point(232, 556)
         Me.ButtonOK.Name = "ButtonOK"
         Me.ButtonOK.TabIndex = 23

@@ -64,6 +64,7 @@ Public Class ExecuteMohid
         End If
 
 
+        RunsToExecute.Clear()
         'Loop for all the child nodes
         CurTreeNode = CType(TreeView1.Nodes(0), myTreeNode)
         Do Until IsNothing(CurTreeNode)
@@ -113,6 +114,7 @@ Public Class ExecuteMohid
                     ' have as many runs as the largest one.
                     If (SimExecutions(i) <> 0) And (SimExecutions(i) <> NoOfRuns) Then
                         MsgBox("You must select the same amount of runs in each simulation", MsgBoxStyle.Critical, "Error")
+                        MohidRun.Finish()
                         Exit Sub
                     End If
                 Next i

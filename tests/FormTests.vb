@@ -128,5 +128,10 @@ Public Class FormTests
 
         CheckRuns(2, 1)
         Assert.Equal("Error", ClickOKForMessage())
+        Assert.Equal(DialogResult.None, Dialog.DialogResult)
+
+        CheckRuns(2, 2)
+        Find(Of Button)("ButtonOK").PerformClick()
+        Assert.Equal(3, Lines("Mohid.bat").Length)
     End Sub
 End Class
