@@ -154,8 +154,11 @@ Public Class ExecuteMohid
                         ' the drive of RootDir, for example "C:", and needs RootDir to begin with
                         ' a drive letter.
                         MohidRun.WriteDataLine(RootDir.Substring(0, 2))
-                        ' With RadioFile selected, no program line is written for the run.
-                        If RadioScreen.Checked Then MohidRun.WriteDataLine("""" & CurExePath & """")
+                    End If
+                    ' With RadioFile selected, or without running the model, the program's output
+                    ' goes to a log file.
+                    If chkRunMohid.Checked And RadioScreen.Checked Then
+                        MohidRun.WriteDataLine("""" & CurExePath & """")
                     Else
                         ' The log name comes from the first group's run. For example, RunID 3
                         ' gives Display_Run3.log.

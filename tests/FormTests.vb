@@ -109,6 +109,10 @@ Public Class FormTests
         Next
         Batch.Add("pause")
         Assert.Equal(Batch, Lines("Mohid.bat"))
+
+        Find(Of RadioButton)("RadioFile").Checked = True
+        Find(Of Button)("ButtonOK").PerformClick()
+        Assert.Equal(Batch(9) & " > Display_Run2.log", Lines("Mohid.bat")(9))
     End Sub
 
     <Fact>
