@@ -245,7 +245,7 @@ Partial Class ExecuteMohid
         '
         'HelpProvider
         '
-        Me.HelpProvider.HelpNamespace = "E:\Program Files\Microsoft Visual Studio .NET\Common7\IDE\MohidHelp.chm"
+        Me.HelpProvider.HelpNamespace = "MohidHelp.chm"
         '
         'ExecuteMohid
         '
