@@ -52,9 +52,16 @@ Public Class FormTests
         Return Caption
     End Function
 
+    'The splash closes itself after two seconds, or at once when its picture is clicked
     <Fact>
     Public Sub SplashClosesItselfWithOK()
         Assert.Equal(DialogResult.OK, New Splash().ShowDialog())
+
+        Dim Clicked As New Splash()
+        AddHandler Clicked.Shown, Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Clicked.Controls(0), {EventArgs.Empty})
+        Dim Watch As Stopwatch = Stopwatch.StartNew()
+        Assert.Equal(DialogResult.OK, Clicked.ShowDialog())
+        Assert.InRange(Watch.ElapsedMilliseconds, 0, 1000)
     End Sub
 
     <Fact>
