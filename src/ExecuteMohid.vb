@@ -84,7 +84,7 @@ Public Class ExecuteMohid
                 Dim i, j, k As Integer
                 Dim CurSimID As Integer
                 Dim CurExePath As String
-                Dim CurExe As String
+                Dim LogFile As String
                 ' There is one slot per simulation and all start at zero. Slots are filled by
                 ' group of consecutive runs with the same simulation, not by SimID.
                 Dim SimExecutions(Simulations.Count - 1) As Integer
@@ -163,9 +163,9 @@ Public Class ExecuteMohid
                         ' The log name comes from the first group's run. For example, RunID 3
                         ' gives Display_Run3.log.
                         i = RunsToExecute.Item(j).RunID
-                        CurExe = "Display_Run" & CStr(i) & ".log"
+                        LogFile = "Display_Run" & CStr(i) & ".log"
 
-                        MohidRun.WriteDataLine("""" & CurExePath & """" & " > " & CurExe)
+                        MohidRun.WriteDataLine("""" & CurExePath & """" & " > " & LogFile)
                     End If
                 Next j
 
