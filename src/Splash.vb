@@ -1,6 +1,6 @@
 Public Class Splash
 
-    Dim TotalSeconds As Single = 0
+    Dim TotalMilliseconds As Single = 0
 
     Public Sub New()
         InitializeComponent()
@@ -11,10 +11,10 @@ Public Class Splash
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        ' Interval is in milliseconds, so this counts milliseconds and 2000 below is two seconds.
-        TotalSeconds += Me.Timer1.Interval
+        ' Interval is in milliseconds, so 2000 below is two seconds.
+        TotalMilliseconds += Me.Timer1.Interval
 
-        If TotalSeconds > 2000 Then
+        If TotalMilliseconds > 2000 Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
 
