@@ -383,9 +383,5 @@ Public Class ExecuteMohid
     End Sub
 
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
-        Dim i As myTreeNode
-
-        i = CType(e.Node, myTreeNode)
-
     End Sub
 End Class
